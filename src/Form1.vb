@@ -351,6 +351,7 @@ L0:
 
                         Dim h2 As UInt64 = GetPathLength(odd(WX)) - Offset
                         If h2 > h Then
+                            odd(WX) = 0         ' The refused child leaves the slot unwritten.
                             Exit For
                         Else
                             If h2 > MaxPathLength Then
