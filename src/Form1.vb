@@ -903,7 +903,7 @@ L0:
                 Exit For
             End If
 
-            Dim threadVal As UInt64 = OffsetPath + pos
+            Dim threadVal As UInt64 = branchPos + pos - 1  ' the chosen child's record index
             layer += 1
             Dim k As UInt64 = DumpSuccessors(OffsetPath, branchPos, N, r, pos, TrancatedStream)
             Console.WriteLine("pos={0} successor={1}", bp, k)
