@@ -95,7 +95,7 @@ Public Class Form1
 L0:
         Debugger.Break()
 
-        Resume Next
+        Err.Raise(Err.Number)   ' 3n+1 passed UInt64: the caller reports it.
     End Function
 
     ''' <summary>

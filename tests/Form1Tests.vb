@@ -7,6 +7,8 @@ Public Class Form1Tests
     Private ReadOnly desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
     Private ReadOnly boxCloser As New Timer With {.Interval = 100}
     Private messages As Integer = 0
+    ' A build that never ends would hold the whole run: this ends it as a failure.
+    Private ReadOnly watchdog As New Threading.Timer(Sub(s) Environment.Exit(1), Nothing, 60000, Threading.Timeout.Infinite)
 
     Public Sub New()
         For Each name In {"CollatzTree.csv", "CollatzChain.csv", "CollatzNumber.csv", "TrancatedTree.csv"}
@@ -22,6 +24,7 @@ Public Class Form1Tests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        watchdog.Dispose()
         boxCloser.Dispose()
         form.Close()
     End Sub
@@ -116,8 +119,8 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub GoRefusesAnEvenRootAndAMultipleOf3()
-        For Each root In {"4", "9"}
+    Public Sub GoRefusesAnEvenRootAMultipleOf3AndARootWhoseStepsPass2To64()
+        For Each root In {"4", "9", "18446744073709551613"}
             Ctl("Start").Text = root
             Assert.True(MessageCame("Gobutton"))
             Assert.Equal("", Ctl("RichText").Text)
