@@ -129,6 +129,7 @@ L0:
     Private Sub TextBox_TextChanged(sender As Object, e As EventArgs) Handles RootNumber.TextChanged, MaxDegree.TextChanged, MaxHeight.TextChanged, MyBase.Load
         ' 根ノードの値、木の階数、木の高さが書き換えられたら最大ノード数を再計算する。
         ' Calculte the node number of the tree.
+        On Error GoTo L0         ' エラーが起きた時の制御を指定します。
 
         If MaxDegree.Text = "" Or MaxHeight.Text = "" Then
             Exit Sub
@@ -140,6 +141,9 @@ L0:
 
         MaxNumber.Text = Trim(Str(MAX))
         ResetFlag()         ' 再計算したらコラッツ計算を初期化する。
+        Exit Sub
+L0:
+        MsgBox("ERROR: " & ErrorToString())
     End Sub
 
     ' Calculate the collatz sequence numbers and

@@ -101,6 +101,9 @@ Public Class Form1Tests
         Assert.Equal("15", Ctl("MaxNumber").Text)
         Ctl("MaxDegree").Text = "1"
         Assert.Equal("4", Ctl("MaxNumber").Text)
+        ' A sign or a letter is reported in a message box.
+        Ctl("MaxDegree").Text = "-"
+        Assert.Equal(1, messages)
     End Sub
 
     <Fact>
