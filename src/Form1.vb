@@ -929,7 +929,6 @@ L0:
         Exit Sub	' 正常終了
 L0:
         MsgBox("ERROR: " & ErrorToString())
-        Resume Next
         If TrancatedStreaming Then		' check if the stream is opend.
             TrancatedStreaming = False  ' close the stream
             TrancatedStream.Close()

@@ -209,5 +209,10 @@ Public Class Form1Tests
         Assert.Equal("3", Ctl("MaxDegree2").Text)
         Assert.Equal("3", Ctl("TreeHeight").Text)
         Assert.Equal(10, Records("TrancatedTree.csv").Count)
+
+        ' A bad item is reported once and ends the walk.
+        Ctl("BranchList").Text = "2, x"
+        Click("TrancTree")
+        Assert.Equal(1, messages)
     End Sub
 End Class
