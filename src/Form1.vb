@@ -496,6 +496,7 @@ L0:     ' エラー発生
                     ' もし64bit変数の範囲を超えたらログを出して終了する。
                     If Mp > UInt64.MaxValue >> 2 Then
                         Console.WriteLine("GetNodeNumber $$$$$$ MM={0} > MAX/4={1}", Mp, UInt64.MaxValue >> 2)
+                        If i = pos - 1 Then result = N
                         GoTo Ten
                     End If
                     Mp *= 4
@@ -785,11 +786,11 @@ L0:
 
     ''' <summary>
     ''' Prints N and its first d children, writing one record per child. writeIndex is advanced for
-    ''' the caller. Returns the child at pos, or N unchanged when that child was not produced.
+    ''' the caller. Returns the child at pos, or 0 when that child was not produced.
     ''' </summary>
     Private Function DumpSuccessors(ByVal readIndex As UInt64, ByRef writeIndex As UInt64, ByVal N As UInt64, ByVal d As UInt64, ByVal pos As UInt64, ByVal SW As StreamWriter) As UInt64
         ' Read the number N and show k-successors.    
-        Dim result As UInt64 = N
+        Dim result As UInt64 = 0
         Dim k As UInt64 = 0
         If N > UInt64.MaxValue Then Debugger.Break()
         If N * 3 > UInt64.MaxValue Then Debugger.Break()	' UInt64.MaxValue / 2 : UInt64.MaxValue
