@@ -433,8 +433,7 @@ L0:
 
             ' The span includes DoEvents and control updates. It excludes time spent paused,
             ' because a pause leaves the loop.
-            Dim MetterAdd As TimeSpan = DateTime.Now - MeterBefore
-            SpendTimeSpan += MetterAdd
+            SpendTimeSpan += DateTime.Now - MeterBefore
             ' hh is the hours component only, so whole days are not shown.
             SpendTime.Text = Trim(SpendTimeSpan.ToString("hh\:mm\:ss"))
 
