@@ -907,7 +907,7 @@ L0:
                 Exit For
             End If
 
-            Dim threadVal As UInt64 = branchPos + pos - 1  ' the chosen child's record index
+            Dim childIndex As UInt64 = branchPos + pos - 1  ' the chosen child's record index
             layer += 1
             Dim k As UInt64 = DumpSuccessors(OffsetPath, branchPos, N, r, pos, TrancatedStream)
             Console.WriteLine("pos={0} successor={1}", bp, k)
@@ -917,7 +917,7 @@ L0:
             End If
             N = k
             backNumber = pos
-            OffsetPath = threadVal
+            OffsetPath = childIndex
         Next
         RichText2.Text &= Str(N)		' Show the last number in the next position.
         TreeHeight.Text = Trim(Str(layer))
